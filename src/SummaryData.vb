@@ -1,0 +1,18 @@
+Public Enum DataSelection
+    UserOnly
+    OperatorsOnly
+    OperatorsVMachine
+    MachineOnly
+    MachineVCapillary
+    MachineVOperator
+    MachineVOperatorandCapillary
+End Enum
+''' <summary>
+''' A value type, so assigning a Points copies all four fields.
+''' </summary>
+Public Structure Points
+    Dim xLS As Single
+    Dim xSS As Single
+    Dim yV As Integer
+    Dim Key As String
+End Structure
