@@ -98,7 +98,7 @@ Public Class PlateSetup
             If tempdir = "" Then Return
             Me.dir = tempdir
             ' Only the last folder name is shown. For example, "C:\runs\P01" shows as "P01".
-            lblDir.Text = Me.dir.Substring(tempdir.LastIndexOf("\") + 1)
+            lblDir.Text = Me.dir.Substring(tempdir.LastIndexOf(Path.DirectorySeparatorChar) + 1)
             Call buttons()
             Dim files() As String = Directory.GetFiles(Me.dir, "*phd.1")
             ' Each well without a file takes the first unclaimed file that MyFile accepts. That
@@ -265,9 +265,9 @@ Public Class PlateSetup
                     Next
                 Next
             Next
-            ' The substring keeps the leading backslash, e.g. "C:\runs\P01" gives "\P01". ADD
-            ' strips backslashes.
-            Call ADD(dir.Substring(dir.LastIndexOf("\")), f.LastWriteTime)
+            ' The substring keeps the leading directory separator, e.g. "C:\runs\P01" gives "\P01".
+            ' ADD strips the separator.
+            Call ADD(dir.Substring(dir.LastIndexOf(Path.DirectorySeparatorChar)), f.LastWriteTime)
 
         End If
         Dim dirs() As String = Directory.GetDirectories(dir)
@@ -309,7 +309,7 @@ Public Class PlateSetup
     Private Sub ADD(ByVal pName As String, ByVal pDate As Date)
         Dim com As New OleDbCommand("Select count(*) from Plate where machineID =@MID and Platename = @PN", con)
         com.Parameters.AddWithValue("@MID", Me.cboMachine.SelectedValue)
-        com.Parameters.AddWithValue("@PN", pName.Replace("\", ""))
+        com.Parameters.AddWithValue("@PN", pName.Replace(Path.DirectorySeparatorChar, ""))
         Try
             Dim cols As Integer
             If con.State <> ConnectionState.Open Then con.Open()
@@ -334,7 +334,7 @@ Public Class PlateSetup
                 Case Else
                     cols = 16
             End Select
-            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, pName.Replace("\", ""), pDate, Me.wellsPeople, cols)
+            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, pName.Replace(Path.DirectorySeparatorChar, ""), pDate, Me.wellsPeople, cols)
             Call addwells()
         Catch ex As Exception
             MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")

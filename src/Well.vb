@@ -146,9 +146,9 @@ Public Class Well
 
     Public Function MyFile(ByVal FileName As String) As Boolean
         Dim name As String = ""
-        ' Only the part after the last backslash is upper-cased; sWell0Name is not, so it must
+        ' Only the part after the last directory separator is upper-cased; sWell0Name is not, so it must
         ' already be upper case to match.
-        name = FileName.Substring(FileName.LastIndexOf("\") + 1).ToUpper
+        name = FileName.Substring(FileName.LastIndexOf(Path.DirectorySeparatorChar) + 1).ToUpper
         ' Matches _NAME_ anywhere, NAME_ at the start, or _NAME.PHD. A failed match leaves any
         ' earlier file in place.
         If name.IndexOf("_" & sWell0Name & "_") > -1 OrElse name.IndexOf(sWell0Name & "_") = 0 OrElse name.IndexOf("_" & sWell0Name & ".PHD") > -1 Then

@@ -158,9 +158,9 @@ Public Class WellInfo
             End If
         End If
 
-        ' Only the part after the last backslash is shown; with no backslash LastIndexOf gives -1
+        ' Only the part after the last directory separator is shown; with none LastIndexOf gives -1
         ' and the whole name is kept.
-        s &= TheFile.Substring(TheFile.LastIndexOf("\") + 1)
+        s &= TheFile.Substring(TheFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Return s
 
     End Function

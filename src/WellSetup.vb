@@ -153,6 +153,18 @@ Public Class WellSetup
         End If
     End Sub
 
+    Private Sub p1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Dim xx As Integer = e.X \ 40
+        Dim yy As Integer = e.Y \ 40
+
+        If yy < 8 And xx < 12 Then
+            ' The tooltip names the person linked to the well under the pointer.
+            If wp(yy, xx).IsMe(e.X, e.Y) AndAlso tt1.GetToolTip(p1) <> wp(yy, xx).UserName Then
+                tt1.SetToolTip(p1, wp(yy, xx).UserName)
+            End If
+        End If
+    End Sub
+
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
