@@ -569,8 +569,10 @@ Public Class StartWindow
 
             End If
 
-            My.Settings("dbQCConnectionString") = conString
             con = New OleDbConnection(conString)
+            txtAvPhred.Text = AvPhred.ToString
+            txtROILong.Text = ROILong.ToString
+            txtROIShort.Text = ROIShort.ToString
 
             gbedit.Enabled = False
             gbPlate.Enabled = True
