@@ -87,7 +87,16 @@ Friend Class Driver
         If forms.Count = 0 Then Exit Sub
         Dim top As Form = forms(forms.Count - 1)
         If steps.Count > 0 AndAlso steps.Peek.Key.Invoke(top) Then
-            steps.Dequeue().Value.Invoke(top)
+            ' Posted, so that a dialog the step opens runs its loop outside this tick.
+            Dim act As Action(Of Form) = steps.Dequeue().Value
+            top.BeginInvoke(New MethodInvoker(Sub()
+                                                  Try
+                                                      act(top)
+                                                  Catch ex As Exception
+                                                      Messages.Add(ex.ToString)
+                                                      top.Close()
+                                                  End Try
+                                              End Sub))
         ElseIf IsMessage(top) Then
             Close(top, DialogResult.OK)
         End If
@@ -95,9 +104,6 @@ Friend Class Driver
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()
-        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            f.Close()
-        Next
     End Sub
 End Class
 
@@ -150,7 +156,7 @@ Friend Class Db
 
     ''' <summary>Opens StartWindow on this database, as the program starts with it chosen.</summary>
     Public Function Start() As dbQC.StartWindow
-        dbQC.My.MySettings.Default("dbQCConnectionString") = Path
+        Global.dbQC.My.MySettings.Default("dbQCConnectionString") = Path
         Dim w As New dbQC.StartWindow
         Using New Driver()
             w.Show()

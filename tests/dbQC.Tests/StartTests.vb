@@ -1,16 +1,119 @@
+Imports dbQC
+
 Public Class StartTests
 
     <Fact>
     Public Sub StartShowsTheStoredSettings()
+        Dim w As StartWindow = New Db().Start()
+        Assert.Equal("350", w.txtROILong.Text)
+        Assert.Equal("150", w.txtROIShort.Text)
+        Assert.Equal("40", w.txtAvPhred.Text)
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartAsksForTheDatabaseAndCancelCloses()
         Dim db As New Db()
-        Dim w As dbQC.StartWindow = db.Start()
-        Try
-            Assert.Equal("350", w.txtROILong.Text)
-            Assert.Equal("150", w.txtROIShort.Text)
-            Assert.Equal("40", w.txtAvPhred.Text)
-        Finally
-            w.Close()
-        End Try
+        Global.dbQC.My.MySettings.Default("dbQCConnectionString") = ""
+        Dim w As New StartWindow
+        Using d As New Driver()
+            d.Choose(db.Path)
+            w.Show()
+        End Using
+        Assert.Equal(db.Path, Global.dbQC.My.MySettings.Default("dbQCConnectionString"))
+        Assert.Equal("350", w.txtROILong.Text)
+        w.btnQuit.PerformClick()
+        Assert.True(w.IsDisposed)
+
+        Global.dbQC.My.MySettings.Default("dbQCConnectionString") = ""
+        w = New StartWindow
+        Using d As New Driver()
+            d.Choose("Cancel")
+            w.Show()
+            Assert.Contains("Could not connect to the data base", d.Messages)
+        End Using
+        Assert.True(w.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOutOfRangeDisableUpdateAndLettersAreRefused()
+        Dim w As StartWindow = New Db().Start()
+        Dim cases = {Tuple.Create(w.txtROILong, w.lblROILong, "99", "1000"),
+                     Tuple.Create(w.txtROIShort, w.lblROIShort, "801", "50"),
+                     Tuple.Create(w.txtAvPhred, w.lblAvPhred, "19", "100")}
+        For Each c In cases
+            c.Item1.Text = c.Item3
+            Assert.Equal(Color.Red, c.Item2.ForeColor)
+            Assert.False(w.btnUpdate.Enabled)
+            c.Item1.Text = c.Item4
+            Assert.Equal(Color.Black, c.Item2.ForeColor)
+            Assert.True(w.btnUpdate.Enabled)
+            c.Item1.Text = "4x"
+            Assert.Equal(c.Item4, c.Item1.Text)
+        Next
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UpdateStoresTheSettingsUnlessPlatesExist()
+        Dim db As New Db()
+        Dim w As StartWindow = db.Start()
+        Db.Login(w)
+        w.tbView.SelectedTab = w.Settings
+        w.txtROILong.Text = "360"
+        w.txtROIShort.Text = "160"
+        w.txtAvPhred.Text = "45"
+        Using d As New Driver()
+            w.btnUpdate.PerformClick()
+            Assert.Equal("The analysis settings where updated.", d.Messages.Single)
+        End Using
+        w.Close()
+        w = db.Start()
+        Assert.Equal({"360", "160", "45"}, {w.txtROILong.Text, w.txtROIShort.Text, w.txtAvPhred.Text})
+
+        db.Exec("insert into Plate ([Date], PlateName) values ('2026-01-01 00:00:00', 'P1')")
+        w.tbView.SelectedTab = w.Settings
+        w.txtROILong.Text = "500"
+        Using d As New Driver()
+            w.btnUpdate.PerformClick()
+            Assert.Equal("You can not change the analysis values when the database contains data.", d.Messages.Single)
+        End Using
+        Assert.Equal(360L, db.Value("select LOILong from Setting"))
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChangeDatabaseLoadsItsSettingsAndLogsOut()
+        Dim second As New Db()
+        second.Exec("update Setting set LOILong = 400, averPhred = 200, LOIShort = 30")
+        Dim w As StartWindow = New Db().Start()
+        Db.Login(w)
+        Using d As New Driver()
+            d.Choose(second.Path)
+            w.miDiffdb.PerformClick()
+        End Using
+        Assert.Equal({"400", "200", "30"}, {w.txtROILong.Text, w.txtROIShort.Text, w.txtAvPhred.Text})
+        Assert.Equal(second.Path, Global.dbQC.My.MySettings.Default("dbQCConnectionString"))
+        Assert.False(w.gbedit.Enabled)
+        Assert.False(w.gBTask.Enabled)
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTitleAndVersion()
+        Dim w As StartWindow = New Db().Start()
+        Dim title As String = "", version As String = ""
+        Using d As New Driver()
+            d.On(Of AboutBox)(Sub(f)
+                                  title = f.lblTitle.Text
+                                  version = f.lblVersion.Text
+                                  f.OKButton.PerformClick()
+                              End Sub)
+            w.miAbout.PerformClick()
+        End Using
+        Assert.Equal("ABI QC Database", title)
+        Assert.Equal("Version 1.0.0.0", version)
+        w.Close()
     End Sub
 
 End Class
