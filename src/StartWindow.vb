@@ -417,9 +417,7 @@ Public Class StartWindow
 
     Private Sub txtIsNumber_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAvPhred.KeyDown, txtROILong.KeyDown, txtROIShort.KeyDown
         ' Back and Delete are let through so digits can still be removed.
-        If Char.IsNumber(Chr(e.KeyCode)) = False AndAlso e.KeyData <> Windows.Forms.Keys.Back AndAlso e.KeyData <> Windows.Forms.Keys.Delete Then
-            NotANumber = True
-        End If
+        NotANumber = Char.IsNumber(Chr(e.KeyCode)) = False AndAlso e.KeyData <> Windows.Forms.Keys.Back AndAlso e.KeyData <> Windows.Forms.Keys.Delete
     End Sub
 
     Private Sub txtIsNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAvPhred.KeyPress, txtROILong.KeyPress, txtROIShort.KeyPress

@@ -4,7 +4,7 @@
 create table Setting (LOILong integer, averPhred integer, LOIShort integer, StartDate datetime);
 create table Person (IDPerson integer primary key autoincrement, PersonName varchar(50) collate nocase, PersonPsswd varchar(15) collate nocase, PersonStatus integer, Admin bit, Operator bit);
 create table Machine (IDMachine integer primary key autoincrement, MachineName varchar(50) collate nocase, CapCount integer, Status bit);
-create table Plate (IDPlate integer primary key autoincrement, [Date] datetime, AverageLongScore integer, AverageShortScore integer, MachineID integer, PersonID integer, PlateName varchar(50) collate nocase);
+create table Plate (IDPlate integer primary key autoincrement, [Date] datetime, AverageLongScore real, AverageShortScore real, MachineID integer, PersonID integer, PlateName varchar(50) collate nocase);
 create table Well (IDWell integer primary key autoincrement, AverLongPhred integer, AverShortPhred integer, PlateID integer, PersonID integer, FileName varchar(255) collate nocase, WellNumber integer, Capillary integer);
 -- In the order StartWindow reads them: long region, short region, Phred cut-off.
 insert into Setting (LOILong, averPhred, LOIShort) values (350, 150, 40);

@@ -99,6 +99,7 @@ Public Class frmMachine
                 cboMachiness.DataSource = ds
                 cboMachiness.DisplayMember = "MachineName"
                 cboMachiness.ValueMember = "IDMachine"
+                cboMachiness.Enabled = True
                 Isloaded = True
                 NewEditMachine()
             Else

@@ -70,8 +70,7 @@ Friend Class Driver
         If path = "Cancel" Then
             CType(Field(dialog, "cancelButton"), Button).PerformClick()
         ElseIf TypeOf dialog Is FolderBrowserDialog Then
-            Dim tree As Object = Field(dialog, "folderBrowserTreeView")
-            tree.GetType.GetProperty("SelectedPath", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(tree, path, Nothing)
+            CType(dialog, FolderBrowserDialog).SelectedPath = path
             CType(Field(dialog, "okButton"), Button).PerformClick()
         Else
             CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = path

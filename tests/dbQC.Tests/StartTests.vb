@@ -51,6 +51,15 @@ Public Class StartTests
             c.Item1.Text = "4x"
             Assert.Equal(c.Item4, c.Item1.Text)
         Next
+        ' A letter is refused; a digit typed after a key that types nothing (End) is not.
+        Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("1"c)
+        PlateTests.Raise(w.txtROILong, "OnKeyDown", New KeyEventArgs(Keys.A))
+        PlateTests.Raise(w.txtROILong, "OnKeyPress", letter)
+        PlateTests.Raise(w.txtROILong, "OnKeyDown", New KeyEventArgs(Keys.End))
+        PlateTests.Raise(w.txtROILong, "OnKeyDown", New KeyEventArgs(Keys.D1))
+        PlateTests.Raise(w.txtROILong, "OnKeyPress", digit)
+        Assert.True(letter.Handled)
+        Assert.False(digit.Handled)
         w.Close()
     End Sub
 
