@@ -49,7 +49,6 @@ Public Class PlateTests
                                     futureRefused = Not f.btnAnalyse.Enabled AndAlso f.lblDate.ForeColor = Color.Red
                                     f.dtpDate.Value = Now.Date
                                     f.btnAnalyse.PerformClick()
-                                    f.btnQuit.PerformClick()
                                 End Sub).Choose(dir)
             w.btnAnalyse.PerformClick()
             Assert.True(d.Done, String.Join(vbLf, d.Messages))
