@@ -16,8 +16,8 @@ Class BasePair
                 'it is properly delimited
                 ibase = str(0).ToUpper
                 iscore = CInt(str(1))
+                iOK = True
             End If
-            iOK = True
         Catch ex As Exception
             iOK = False
         End Try

@@ -37,6 +37,8 @@ Public Class DeletePlate
         Dim sCmd As String
         Dim NoRecords As Integer
 
+        ' The plate named in the box is the one checked and deleted, even if another is still selected.
+        cboPlates.SelectedIndex = cboPlates.FindStringExact(cboPlates.Text.Trim)
         sCmd = "Select count(*) from Plate where Plate.PlateName = @name"
         Dim MyCommand As New OleDbCommand(sCmd, con)
         MyCommand.Parameters.AddWithValue("@name", cboPlates.Text.Trim)
@@ -140,7 +142,9 @@ Public Class DeletePlate
             Call Info()
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Error")
+            cboPlates.Enabled = False
+            btnDelete.Enabled = False
         Finally
             Try
                 con.Close()
@@ -175,14 +179,13 @@ Public Class DeletePlate
             Dim Reader As OleDbDataReader = command.ExecuteReader
             If Reader.HasRows Then
                 Reader.Read()
-                ' Both scores are read as Int32; a null field throws, and the empty Catch leaves
-                ' the label as it was.
+                ' Both scores are read as Int32; a null field throws, and the Catch shows the error.
                 lblInfo.Text = "Plate details: Ran on: '" + Reader.GetString(0).Trim + "', by: '" + Reader.GetString(1) + "' on " + Reader.GetDateTime(2).ToShortDateString + _
                 "." + vbNewLine + "Average Phred scores: '" + Reader.GetInt32(3).ToString + " and " + Reader.GetInt32(4).ToString
 
             End If
         Catch ex As Exception
-
+            MsgBox("An error occurred" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Try
                 con.Close()

@@ -161,8 +161,15 @@ Public Class Graphs
             stGraph.FillEllipse(Drawing.Brushes.Blue, CSng(40 - 2 + scaleX * DataPoints(i).yV), CSng(maxAvailableY - 90 - 2 - DataPoints(i).xLS * scaleY), 5, 5)
             stGraph.FillEllipse(Drawing.Brushes.Red, CSng(40 - 2 + scaleX * DataPoints(i).yV), CSng(maxAvailableY - 90 - 2 - DataPoints(i).xSS * scaleY), 5, 5)
         Next
+        stGraph.Dispose()
+        stFont.Dispose()
+        stFMT.Dispose()
+        ' The plot replaced, and any set drawn on a copy of it, are freed once the new one shows.
+        Dim oldImage As Drawing.Image = p1.Image, oldBTM As Drawing.Bitmap = Me.stBTM
         Me.stBTM = stBTM
         p1.Image = stBTM
+        If oldImage IsNot Nothing AndAlso oldImage IsNot oldBTM Then oldImage.Dispose()
+        If oldBTM IsNot Nothing Then oldBTM.Dispose()
     End Sub
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         Me.Close()
@@ -177,6 +184,7 @@ Public Class Graphs
                 stW = New IO.StreamWriter(Path, False)
                 stW.Write(result)
             Catch ex As Exception
+                MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
             Finally
                 Try : stW.Close() : Catch ex As Exception : End Try
             End Try
@@ -239,6 +247,12 @@ Public Class Graphs
             nGr.FillEllipse(Drawing.Brushes.Black, Pa(0).X - 1, Pa(0).Y - 1, 6, 6)
             nGr.FillEllipse(Drawing.Brushes.Black, Pb(0).X - 1, Pb(0).Y - 1, 6, 6)
         End If
+        nGr.Dispose()
+        Bp.Dispose()
+        Fp.Dispose()
+        ' An earlier set's copy is freed; the base plot is kept for the next set.
+        Dim oldImage As Drawing.Image = p1.Image
         p1.Image = nImg
+        If oldImage IsNot stBTM Then oldImage.Dispose()
     End Sub
 End Class

@@ -8,6 +8,11 @@ Partial Class PlateData
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing Then
+                g.Dispose()
+                btm.Dispose()
+                f.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try

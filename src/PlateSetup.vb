@@ -69,6 +69,7 @@ Public Class PlateSetup
                 Me.cboWorker.Enabled = False
             End If
         Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Try
                 ' The connection is passed in by the caller, so it is always returned closed, even
@@ -235,6 +236,7 @@ Public Class PlateSetup
 
     Private Sub btnDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDir.Click
         Dim dir As String = FileAccessClass.FileString(FileAccessClass.FileJob.Directory, "Select folder", "")
+        If dir = "Cancel" OrElse dir = "" Then Return
         ThisFolder(dir)
     End Sub
 

@@ -186,6 +186,7 @@ Public Class SelectPlate
             End If
             Info()
         Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Try
                 con.Close()
@@ -219,7 +220,8 @@ Public Class SelectPlate
             comm.Parameters.AddWithValue("@PID", cboPlates.SelectedValue)
             user = comm.ExecuteReader
 
-            ' If no row comes back, MacN, UseN, PlaN and PlaID keep the previous plate's values.
+            ' If no row comes back, MacN, UseN, PlaN and PlaID keep the previous plate's values, so
+            ' viewing is blocked.
             If user.HasRows Then
                 user.Read()
                 ' Trimmed because it is used as the lookup key for Capcount when the plate is
@@ -233,8 +235,12 @@ Public Class SelectPlate
                                 MacN & "', by: '" & _
                                 UseN & "' on " & user.GetDateTime(2).ToShortDateString & "." & vbCrLf & _
                                 "Average Phred scores: '" & user.GetInt32(3).ToString & " and " & user.GetInt32(4).ToString & "' (Long and short)"
+            Else
+                btnView.Enabled = False
             End If
         Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            btnView.Enabled = False
         Finally
             Try
                 con.Close()

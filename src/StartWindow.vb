@@ -292,8 +292,8 @@ Public Class StartWindow
             If dr.HasRows Then
                 dr.Read()
                 ROILong = dr.GetInt32(0)
-                ROIShort = dr.GetInt32(1)
-                AvPhred = dr.GetInt32(2)
+                ROIShort = dr.GetInt32(2)
+                AvPhred = dr.GetInt32(1)
                 dr.Close()
 
                 'use the date of the first plate in the database
@@ -528,8 +528,6 @@ Public Class StartWindow
             ' settings are replaced only after it opens and its settings are read.
             conNew.Open()
 
-            My.Settings("dbQCConnectionString") = strNew
-
             conString = conNew.ConnectionString
 
             'Get the ROI values from the data base
@@ -542,8 +540,8 @@ Public Class StartWindow
             If dr.HasRows Then
                 dr.Read()
                 ROILong = dr.GetInt32(0)
-                ROIShort = dr.GetInt32(1)
-                AvPhred = dr.GetInt32(2)
+                ROIShort = dr.GetInt32(2)
+                AvPhred = dr.GetInt32(1)
                 dr.Close()
 
 
@@ -567,6 +565,7 @@ Public Class StartWindow
 
             End If
 
+            My.Settings("dbQCConnectionString") = strNew
             con = New OleDbConnection(conString)
             txtAvPhred.Text = AvPhred.ToString
             txtROILong.Text = ROILong.ToString
@@ -627,9 +626,10 @@ Public Class StartWindow
             com.Parameters.Clear()
             ' The condition matches every Setting row whose LOILong is not negative.
             com.CommandText = "Update [Setting] set LoiLong = @LOIL, averPhred = @aPhD, LOIShort = @LOIS where LOILong > -1"
+            ' OleDb binds parameters by position, so they are added in the placeholders' order.
             com.Parameters.Add("@LOIL", OleDbType.Integer)
-            com.Parameters.Add("@LOIS", OleDbType.Integer)
             com.Parameters.Add("@aPhD", OleDbType.Integer)
+            com.Parameters.Add("@LOIS", OleDbType.Integer)
 
             com.Parameters("@LOIL").Value = iL
             com.Parameters("@LOIS").Value = [iS]

@@ -222,7 +222,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -268,7 +269,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -316,7 +318,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -361,7 +364,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -412,7 +416,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -460,7 +465,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()
@@ -512,7 +518,8 @@ Public Class Trends
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
+            rstr = ""
         Finally
             Try
                 con.Close()

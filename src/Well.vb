@@ -53,14 +53,14 @@ Public Class Well
     End Sub
 
     Public Sub DrawMe(ByVal g As System.Drawing.Graphics, ByVal f As System.Drawing.Font)
-        ' Always 30 pixels square from (ix1, iy1); ix2 and iy2 are used only by IsMe.
-        g.DrawRectangle(Pens.Black, ix1, iy1, 30, 30)
         ' "Not set" marks a well with no person; any other name, even an empty one, fills blue.
         If sUserName = "Not set" Then
             g.FillRectangle(Brushes.Pink, ix1, iy1, 30, 30)
         Else
             g.FillRectangle(Brushes.PowderBlue, ix1, iy1, 30, 30)
         End If
+        ' Always 30 pixels square from (ix1, iy1), drawn over the fill; ix2 and iy2 are used only by IsMe.
+        g.DrawRectangle(Pens.Black, ix1, iy1, 30, 30)
         g.DrawString(sWell0Name, f, Brushes.Black, ix1 + 0, iy1 + 7)
     End Sub
 
@@ -254,7 +254,7 @@ Public Class Well
         End Try
         ii = 0  'Long Read
         'check if long has enough data
-        If bBP.Count > ROI(ii) Then
+        If bBP.Count >= ROI(ii) Then
             ReDim iScore(bBP.Count - 1)
             bLong(ii) = True
             For i = 0 To bBP.Count - 1
@@ -294,16 +294,14 @@ Public Class Well
             bShort(ii) = False
         End If
         ROILS = sDone
-        ' The stored flag is bLong, so it reports whether the read was longer than the region; the
-        ' AvPhred result is not kept.
-        ROILB = bLong(ii)
+        ROILB = bPass(ii)
         ' Totals must restart, or the short region would build on the long region's sums.
         fScore = 0  'Reset for short find
         sum = 0
         sDone = 0
         ii = 1   'Short Read
         'check if short has enough data
-        If bBP.Count > ROI(ii) Then
+        If bBP.Count >= ROI(ii) Then
             ReDim iScore(bBP.Count - 1)
             bLong(ii) = True
             For i = 0 To bBP.Count - 1
@@ -338,6 +336,6 @@ Public Class Well
             bShort(ii) = False
         End If
         ROISS = sDone
-        ROISB = bLong(ii)
+        ROISB = bPass(ii)
     End Sub
 End Class

@@ -70,8 +70,6 @@ Public Class WellInfo
     ''' </summary>
     Public Sub DrawMe(ByVal g As Graphics, ByVal f As Font, ByVal Value As PlateData.Info)
 
-        g.DrawRectangle(Pens.Black, ix1, iy1, 30, 30)
-
         Select Case Value
             Case PlateData.Info.LongPass
                 ' Wells without data are grey whatever their flags.
@@ -106,6 +104,7 @@ Public Class WellInfo
                     End If
                 End If
         End Select
+        g.DrawRectangle(Pens.Black, ix1, iy1, 30, 30)
 
         'Print well sample name instead of username
         g.DrawString(sWell0Name, f, Brushes.Black, ix1 + 1, iy1 + 7)
@@ -191,7 +190,7 @@ Public Class WellInfo
 
     Public ReadOnly Property HasFile() As Boolean
         Get
-            If TheFile = "" Then
+            If TheFile = "" OrElse TheFile = "No file" Then
                 Return False
             Else
                 Return True

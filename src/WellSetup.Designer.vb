@@ -9,6 +9,11 @@ Partial Class WellSetup
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing Then
+                g.Dispose()
+                btm.Dispose()
+                f.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try

@@ -62,7 +62,8 @@ Public Class WellSetup
                 cboPeople.Enabled = False    'Diasble the combobox if no active Personnel
             End If
         Catch ex3 As Exception
-            'do nothing, not fatal
+            MsgBox("An error occurred" & vbCrLf & ex3.Message, MsgBoxStyle.Information, "Error")
+            cboPeople.Enabled = False
         Finally
             ' Runs whether or not the query failed, so the connection is left closed either way.
             Try
@@ -93,6 +94,8 @@ Public Class WellSetup
         ' column 2, row 3.
         xx = e.X \ 40
         yy = e.Y \ 40
+        ' With no person to pick, clicks link nobody.
+        If Not cboPeople.Enabled Then Exit Sub
         If xx < 12 And yy < 8 Then
             ' IsMe ignores clicks in the gaps around each drawn square.
             If wp(yy, xx).IsMe(e.X, e.Y) Then      'Is it the capillary clicked
@@ -100,8 +103,6 @@ Public Class WellSetup
                 If KeyPressed.ToUpper = "C" Then
                     For x1 = yy To 7
                         wp(x1, xx).UserName = cboPeople.Text
-                        ' With no person in the list SelectedValue is Nothing, which CInt turns
-                        ' into 0.
                         wp(x1, xx).UserID = CInt(cboPeople.SelectedValue)
                         wp(x1, xx).DrawMe(g, f)
                     Next

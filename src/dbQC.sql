@@ -6,8 +6,8 @@ create table Person (IDPerson integer primary key autoincrement, PersonName varc
 create table Machine (IDMachine integer primary key autoincrement, MachineName varchar(50) collate nocase, CapCount integer, Status bit);
 create table Plate (IDPlate integer primary key autoincrement, [Date] datetime, AverageLongScore real, AverageShortScore real, MachineID integer, PersonID integer, PlateName varchar(50) collate nocase);
 create table Well (IDWell integer primary key autoincrement, AverLongPhred integer, AverShortPhred integer, PlateID integer, PersonID integer, FileName varchar(255) collate nocase, WellNumber integer, Capillary integer);
--- In the order StartWindow reads them: long region, short region, Phred cut-off.
-insert into Setting (LOILong, averPhred, LOIShort) values (350, 150, 40);
+-- The long region, the average Phred cut-off and the short region.
+insert into Setting (LOILong, averPhred, LOIShort) values (350, 40, 150);
 -- The placeholder owner of unlinked wells; with no password nobody logs in as it.
 insert into Person (PersonName, PersonPsswd, PersonStatus, Admin, Operator) values ('Not set', null, 0, 0, 0);
 insert into Person (PersonName, PersonPsswd, PersonStatus, Admin, Operator) values ('admin', 'admin', 1, 1, 1);

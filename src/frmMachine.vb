@@ -24,6 +24,7 @@ Public Class frmMachine
         chkCurrent.Checked = False
         txtMachinename.Enabled = True
         chkCurrent.Enabled = True
+        cbocapillaries.Enabled = True
         Me.cbocapillaries.SelectedIndex = 0
         ID = -1
         Me.GroupBox2.Text = "Adding a new Machine"
@@ -66,6 +67,7 @@ Public Class frmMachine
                 End If
                 txtMachinename.Enabled = True
                 chkCurrent.Enabled = True
+                cbocapillaries.Enabled = True
             Else
                 txtMachinename.Text = ""
                 chkCurrent.Checked = False
@@ -104,11 +106,13 @@ Public Class frmMachine
                 NewEditMachine()
             Else
                 ' With an empty table the form goes straight into add mode, and the list is
-                ' disabled because there is nothing to pick.
-                btnNew.PerformClick()
+                ' disabled because there is nothing to pick. The handler is called directly, as
+                ' PerformClick does nothing while the form is not yet shown.
+                btnNew_Click(btnNew, EventArgs.Empty)
                 cboMachiness.Enabled = False
             End If
         Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Try
                 con.Close()

@@ -69,6 +69,7 @@ Public Class frmPerson
                 chkOperator.Checked = False
             End If
         Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Try
                 con.Close()
@@ -81,7 +82,8 @@ Public Class frmPerson
     Private Sub frmPerson_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         BindPerson()
         IsLoaded = True
-        NewEdituser()
+        ' A form that BindPerson put into adding a user stays there.
+        If Not bnew Then NewEdituser()
     End Sub
 
     Private Sub BindPerson()
@@ -95,10 +97,12 @@ Public Class frmPerson
                 cboUsers.DisplayMember = "PersonName"
                 cboUsers.ValueMember = "IDPerson"
                 cboUsers.SelectedIndex = 0
+                cboUsers.Enabled = True
                 IsLoaded = True
                 NewEdituser()
             Else
-                btnNew.PerformClick()
+                ' PerformClick does nothing while the form is not yet shown.
+                btnNew_Click(btnNew, EventArgs.Empty)
                 cboUsers.Enabled = False
             End If
         Catch ex As Exception

@@ -140,8 +140,9 @@ Public Class PlateTests
             d.On(Of PlateSetup)(Sub(f)
                                     Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Home Or Keys.Alt Or Keys.Shift))
                                     f.btnDir.PerformClick()
+                                    f.btnDir.PerformClick()
                                     f.btnQuit.PerformClick()
-                                End Sub).Choose(root)
+                                End Sub).Choose("Cancel").Choose(root)
             w.btnAnalyse.PerformClick()
             Assert.True(d.Done)
         End Using
@@ -203,6 +204,10 @@ Public Class PlateTests
                                          listed.Add(CStr(r("PlateName")))
                                      Next
                                      details = f.lblInfo.Text
+                                     ' The plate whose name is typed over the selected one (Alpha) is deleted.
+                                     f.txtName.Text = ""
+                                     f.btnLimit.PerformClick()
+                                     CType(GetType(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.cboPlates), TextBox).Text = "Beta"
                                      f.btnDelete.PerformClick()
                                      f.btnQuit.PerformClick()
                                  End Sub).Answer(DialogResult.Yes)

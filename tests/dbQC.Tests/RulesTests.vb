@@ -18,6 +18,8 @@ Public Class RulesTests
         Assert.True(w.MyFile(Path.Combine(dir, "A01_x.phd.1")))
         w.Calculate(2, 3, 30)
         Assert.Equal({35.0F, 30.0F}, {w.ROILong_Score, w.ROIShort_Score})
+        w.Calculate(2, 3, 31)
+        Assert.Equal({True, False}, {w.ROILong_Pass, w.ROIShort_Pass})
         w.Calculate(10, 5, 30)
         Assert.Equal({-10.0F, -20.0F}, {w.ROILong_Score, w.ROIShort_Score})
     End Sub
@@ -47,7 +49,7 @@ Public Class RulesTests
         Dim bp As New BasePair("a 20 x")
         Assert.Equal({"A", "20", "True"}, {bp.Base, bp.Score.ToString, bp.OK.ToString})
         Assert.False(New BasePair("a x 5").OK)
-        Assert.Equal(0, New BasePair("a 20").Score)
+        Assert.False(New BasePair("a 20").OK)
     End Sub
 
     <Fact>

@@ -76,6 +76,7 @@ Public Class StartTests
             w.btnUpdate.PerformClick()
             Assert.Equal("The analysis settings where updated.", d.Messages.Single)
         End Using
+        Assert.Equal("360 45 160", db.Value("select LOILong || ' ' || averPhred || ' ' || LOIShort from Setting"))
         w.Close()
         w = db.Start()
         Assert.Equal({"360", "160", "45"}, {w.txtROILong.Text, w.txtROIShort.Text, w.txtAvPhred.Text})
@@ -94,7 +95,7 @@ Public Class StartTests
     <Fact>
     Public Sub ChangeDatabaseLoadsItsSettingsAndLogsOut()
         Dim second As New Db()
-        second.Exec("update Setting set LOILong = 400, averPhred = 200, LOIShort = 30")
+        second.Exec("update Setting set LOILong = 400, averPhred = 30, LOIShort = 200")
         Dim w As StartWindow = New Db().Start()
         Db.Login(w)
         Using d As New Driver()
@@ -105,6 +106,16 @@ Public Class StartTests
         Assert.Equal(second.Path, Global.dbQC.My.MySettings.Default("dbQCConnectionString"))
         Assert.False(w.gbedit.Enabled)
         Assert.False(w.gBTask.Enabled)
+
+        ' A file without the Setting table is refused, and the program keeps the database it has.
+        Dim broken As New Db()
+        broken.Exec("drop table Setting")
+        Using d As New Driver()
+            d.Choose(broken.Path)
+            w.miDiffdb.PerformClick()
+            Assert.StartsWith("The database connection could not be made", d.Messages.Single)
+        End Using
+        Assert.Equal(second.Path, Global.dbQC.My.MySettings.Default("dbQCConnectionString"))
         w.Close()
     End Sub
 

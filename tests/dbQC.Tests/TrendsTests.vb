@@ -50,13 +50,16 @@ Public Class TrendsTests
                                         g.cboKeys.SelectedIndex = 1
                                         redrawn = g.p1.Image IsNot before
                                         g.btnSave.PerformClick()
+                                        g.btnSave.PerformClick()
                                     End If
                                     g.btnBack.PerformClick()
                                 End Sub)
-                If first Then d.Choose(saved)
+                ' The first save goes to a folder that is a file, and its error is shown.
+                If first Then d.Choose(Path.Combine(db.Path, "trend.xls")).Choose(saved)
             Next
             w.btnTrends.PerformClick()
             Assert.True(d.Done, String.Join(vbLf, d.Messages))
+            Assert.StartsWith("An error occurred", d.Messages.Single)
         End Using
         Assert.Equal({"bob,jane", "bob,jane", "ABI3100,ABI3730"}, lists)
         Assert.Equal({"User trend: bob, jane", "Operator trend: bob, jane", "Operator, Machine trend: bob : ABI3100, jane : ABI3730",
@@ -67,6 +70,30 @@ Public Class TrendsTests
         Assert.Equal("AVGLong" & vbTab & "AVGShort" & vbTab & "Plate name" & vbTab & "User" & vbTab & "Run date" & vbCrLf &
                      "35.4" & vbTab & "25.5" & vbTab & "P1" & vbTab & "bob" & vbTab & d1.ToShortDateString & vbCrLf &
                      "50" & vbTab & "50" & vbTab & "P2" & vbTab & "jane" & vbTab & d2.ToShortDateString & vbCrLf, File.ReadAllText(saved))
+        w.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AFailedReadShowsAnErrorAndNoGraph()
+        Dim db As New Db()
+        db.Exec("insert into Machine (MachineName, CapCount, Status) values ('ABI3730', 1, 1);" &
+                "insert into Plate ([Date], MachineID, PersonID, PlateName) values ('" & Now.ToString("yyyy-MM-dd") & " 00:00:00', 1, 2, 'P1');" &
+                "insert into Well (AverLongPhred, AverShortPhred, PlateID, PersonID, FileName, WellNumber, Capillary) values (null, null, 1, 2, 'a', 0, 1)")
+        Dim w As StartWindow = db.Start()
+        Dim charted As Boolean
+        Using d As New Driver()
+            d.On(Of Trends)(Sub(t)
+                                t.btnShow.PerformClick()
+                                t.btnQuit.PerformClick()
+                            End Sub)
+            d.On(Of Graphs)(Sub(g)
+                                charted = True
+                                g.btnBack.PerformClick()
+                            End Sub)
+            w.btnTrends.PerformClick()
+            Assert.StartsWith("An error occurred", d.Messages.Single)
+        End Using
+        Assert.False(charted)
         w.Close()
     End Sub
 
