@@ -76,8 +76,7 @@ Public Class TrendsTests
     <Fact>
     Public Sub AFailedReadShowsAnErrorAndNoGraph()
         Dim db As New Db()
-        db.Exec("insert into Machine (MachineName, CapCount, Status) values ('ABI3730', 1, 1);" &
-                "insert into Plate ([Date], MachineID, PersonID, PlateName) values ('" & Now.ToString("yyyy-MM-dd") & " 00:00:00', 1, 2, 'P1');" &
+        db.Exec("insert into Plate ([Date], MachineID, PersonID, PlateName) values ('" & Now.ToString("yyyy-MM-dd") & " 00:00:00', 1, 2, 'P1');" &
                 "insert into Well (AverLongPhred, AverShortPhred, PlateID, PersonID, FileName, WellNumber, Capillary) values (null, null, 1, 2, 'a', 0, 1)")
         Dim w As StartWindow = db.Start()
         Dim charted As Boolean
