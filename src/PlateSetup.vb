@@ -6,10 +6,10 @@ Public Class PlateSetup
     Dim objP As Person
     Dim dir As String = ""
     ''' <summary>
-    ''' b1 means a machine is chosen, b2 an operator, b3 that the wells are linked. buttons()
-    ''' enables Analyse only when all three are set.
+    ''' Whether a machine and an operator are chosen and the wells are linked; buttons() enables
+    ''' Analyse only when all three are set.
     ''' </summary>
-    Dim b1, b2, b3 As Boolean
+    Dim MachineChosen, OperatorChosen, WellsLinked As Boolean
     ''' <summary>
     ''' Eight rows (A to H) by twelve columns (1 to 12). The constructor replaces this array with
     ''' the caller's grid, and btnUD or NewWells may replace it again.
@@ -50,7 +50,7 @@ Public Class PlateSetup
                 Me.cboMachine.DataSource = dt
                 Me.cboMachine.DisplayMember = "MachineName"
                 Me.cboMachine.ValueMember = "IDMachine"
-                If dt.Rows.Count > 1 Then b1 = True
+                If dt.Rows.Count > 1 Then MachineChosen = True
             Else
                 Me.cboMachine.Enabled = False
             End If
@@ -64,7 +64,7 @@ Public Class PlateSetup
                 Me.cboWorker.DataSource = dt
                 Me.cboWorker.DisplayMember = "PersonName"
                 Me.cboWorker.ValueMember = "IDPerson"
-                If dt.Rows.Count > 1 Then b2 = True
+                If dt.Rows.Count > 1 Then OperatorChosen = True
             Else
                 Me.cboWorker.Enabled = False
             End If
@@ -122,8 +122,8 @@ Public Class PlateSetup
     End Sub
 
     ''' <summary>
-    ''' Analyse is enabled only when the run date is not after today, b1, b2 and b3 are set, a
-    ''' folder is chosen and the plate name is not blank.
+    ''' Analyse is enabled only when the run date is not after today, a machine and an operator are
+    ''' chosen, the wells are linked, a folder is chosen and the plate name is not blank.
     ''' </summary>
     Private Sub buttons()
         If Me.dtpDate.Value.Date > Now.Date Then
@@ -131,9 +131,9 @@ Public Class PlateSetup
             lblDate.ForeColor = Color.Red
         Else
             lblDate.ForeColor = Color.Black
-            If Not b1 Or Not b2 Then
+            If Not MachineChosen Or Not OperatorChosen Then
                 Me.btnAnalyse.Enabled = False
-            ElseIf Not b3 Then
+            ElseIf Not WellsLinked Then
                 Me.btnAnalyse.Enabled = False
             ElseIf Me.dir.Trim = "" Then
                 Me.btnAnalyse.Enabled = False
@@ -146,12 +146,12 @@ Public Class PlateSetup
     End Sub
 
     Private Sub cboMachine_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMachine.SelectedIndexChanged
-        b1 = True
+        MachineChosen = True
         Call buttons()
     End Sub
 
     Private Sub cboWorker_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWorker.SelectedIndexChanged
-        b2 = True
+        OperatorChosen = True
         Call buttons()
     End Sub
 
@@ -165,7 +165,7 @@ Public Class PlateSetup
         com.Parameters.AddWithValue("@MID", Me.cboMachine.SelectedValue)
         com.Parameters.AddWithValue("@PN", Me.txtPlateName.Text.Trim)
         Try
-            Dim cols As Integer
+            Dim capillaries As Integer
             If con.State <> ConnectionState.Open Then con.Open()
             Dim i As Integer = com.ExecuteScalar
             If i > 0 Then
@@ -178,20 +178,20 @@ Public Class PlateSetup
                 Exit Sub
             End If
             com.CommandText = "Select Machine.CapCount from Machine where Machine.IDMachine = @MID"
-            cols = com.ExecuteScalar
+            capillaries = com.ExecuteScalar
             ' CapCount is a code, not a count: 1 gives 16 capillaries, 2 gives 48, 3 gives 96. Any
             ' other value falls back to 16.
-            Select Case cols
+            Select Case capillaries
                 Case 1
-                    cols = 16
+                    capillaries = 16
                 Case 2
-                    cols = 48
+                    capillaries = 48
                 Case 3
-                    cols = 96
+                    capillaries = 96
                 Case Else
-                    cols = 16
+                    capillaries = 16
             End Select
-            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, Me.txtPlateName.Text.Trim, Me.dtpDate.Value, Me.wellsPeople, cols)
+            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, Me.txtPlateName.Text.Trim, Me.dtpDate.Value, Me.wellsPeople, capillaries)
             ' OK tells the caller that ThisJob and Wells are ready to use.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
@@ -216,7 +216,7 @@ Public Class PlateSetup
                 Me.wellsPeople(r, c).UserName = "Not set"
             Next
         Next
-        b3 = True
+        WellsLinked = True
         Call buttons()
     End Sub
 
@@ -224,9 +224,10 @@ Public Class PlateSetup
         Dim w As New WellSetup(Me.wellsPeople, con)
         w.ShowDialog()
         If w.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
-        ' The grid and b3 change only when WellSetup returns OK. Cancel keeps the previous links.
+        ' The grid and WellsLinked change only when WellSetup returns OK. Cancel keeps the previous
+        ' links.
         Me.wellsPeople = w.WellPeople
-        b3 = True
+        WellsLinked = True
         Call buttons()
     End Sub
 
@@ -268,8 +269,8 @@ Public Class PlateSetup
                 Next
             Next
             ' The substring keeps the leading directory separator, e.g. "C:\runs\P01" gives "\P01".
-            ' ADD strips the separator.
-            Call ADD(dir.Substring(dir.LastIndexOf(Path.DirectorySeparatorChar)), f.LastWriteTime)
+            ' AddPlate strips the separator.
+            Call AddPlate(dir.Substring(dir.LastIndexOf(Path.DirectorySeparatorChar)), f.LastWriteTime)
 
         End If
         Dim dirs() As String = Directory.GetDirectories(dir)
@@ -308,12 +309,12 @@ Public Class PlateSetup
     ''' This does the same checks as btnAnalyse but writes at once through addwells. Errors are
     ''' caught here, so the recursion continues with the next folder.
     ''' </summary>
-    Private Sub ADD(ByVal pName As String, ByVal pDate As Date)
+    Private Sub AddPlate(ByVal pName As String, ByVal pDate As Date)
         Dim com As New OleDbCommand("Select count(*) from Plate where machineID =@MID and Platename = @PN", con)
         com.Parameters.AddWithValue("@MID", Me.cboMachine.SelectedValue)
         com.Parameters.AddWithValue("@PN", pName.Replace(Path.DirectorySeparatorChar, ""))
         Try
-            Dim cols As Integer
+            Dim capillaries As Integer
             If con.State <> ConnectionState.Open Then con.Open()
             Dim i As Integer = com.ExecuteScalar
             If i > 0 Then
@@ -325,18 +326,18 @@ Public Class PlateSetup
                 Exit Sub
             End If
             com.CommandText = "Select Machine.CapCount from Machine where Machine.IDMachine = @MID"
-            cols = com.ExecuteScalar
-            Select Case cols
+            capillaries = com.ExecuteScalar
+            Select Case capillaries
                 Case 1
-                    cols = 16
+                    capillaries = 16
                 Case 2
-                    cols = 48
+                    capillaries = 48
                 Case 3
-                    cols = 96
+                    capillaries = 96
                 Case Else
-                    cols = 16
+                    capillaries = 16
             End Select
-            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, pName.Replace(Path.DirectorySeparatorChar, ""), pDate, Me.wellsPeople, cols)
+            jJob = New Job(Me.cboWorker.SelectedValue, Me.cboMachine.SelectedValue, pName.Replace(Path.DirectorySeparatorChar, ""), pDate, Me.wellsPeople, capillaries)
             Call addwells()
         Catch ex As Exception
             MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
