@@ -21,7 +21,7 @@ Public Class StartWindow
     ''' ID of the person named 'Not set'. It becomes the default owner of every new well and stays 0
     ''' if that row is missing or the lookup fails.
     ''' </summary>
-    Private iID As Integer
+    Private NotSetID As Integer
 
     ''' <summary>
     ''' Set in KeyDown and consumed by the next KeyPress, which then swallows that character.
@@ -238,18 +238,18 @@ Public Class StartWindow
     Private Sub StartWindow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The zone check only warns. Loading continues whatever the zone is.
-        Dim strZone As Zone = Zone.CreateFromUrl(My.Application.Info.DirectoryPath)
+        Dim appZone As Zone = Zone.CreateFromUrl(My.Application.Info.DirectoryPath)
 
-        Select Case strZone.SecurityZone.ToString.ToUpper
-            Case "Internet".ToUpper, "Intranet".ToUpper
-                MsgBox("The programme is running from the " & strZone.SecurityZone.ToString & "." & vbCrLf & _
+        Select Case appZone.SecurityZone.ToString.ToUpper
+            Case "INTERNET", "INTRANET"
+                MsgBox("The programme is running from the " & appZone.SecurityZone.ToString & "." & vbCrLf & _
                        "Depending on your computer settings the programme may not be able to open and/or save files." & vbCrLf & _
                        "If the programme does not respond when you try to open or save a file move the programme file to your desktop and retry.", MsgBoxStyle.Information, "Untrusted site")
-            Case "NoZone".ToUpper
+            Case "NOZONE"
                 MsgBox("The programme cann't workout where it is running from." & vbCrLf & _
                        "Depending on your computer settings the programme may not be able to open and/or save files." & vbCrLf & _
                        "If the programme does not respond when you try to open or save a file move the programme file to your desktop and retry.", MsgBoxStyle.Information, "Untrusted site")
-            Case "Untrusted".ToUpper
+            Case "UNTRUSTED"
                 MsgBox("The programme is running from an Untrusted zone." & vbCrLf & _
                        "Depending on your computer settings the programme may not be able to open and/or save files." & vbCrLf & _
                        "If the programme does not respond when you try to open or save a file move the programme file to your desktop and retry.", MsgBoxStyle.Information, "Untrusted site")
@@ -322,7 +322,7 @@ Public Class StartWindow
             MsgBox("Could not connect to the data base" & vbCrLf & _
                     "Use the Admin > Change database menu to select a new database" & vbCrLf & _
                     ex.Message, MsgBoxStyle.Information, "Error")
-            ' Leaving here skips filling the text boxes and the 'Not set' lookup, so iID stays 0.
+            ' Leaving here skips filling the text boxes and the 'Not set' lookup, so NotSetID stays 0.
             Exit Sub
         Catch ex As Exception
             MsgBox("Could not connect to the data base" & vbCrLf & _
@@ -347,7 +347,7 @@ Public Class StartWindow
             If con.State <> ConnectionState.Open Then con.Open()
 
             com.CommandText = "Select IDPerson from Person where PersonName = 'Not set'"
-            iID = com.ExecuteScalar()
+            NotSetID = com.ExecuteScalar()
 
         Catch ex As Exception
         Finally
@@ -361,7 +361,7 @@ Public Class StartWindow
 
     Private Sub NewWells()
         Dim iCount, i, j As Integer
-        Dim ptTL As New System.Drawing.Rectangle(5, 5, 30, 30)
+        Dim rect As New System.Drawing.Rectangle(5, 5, 30, 30)
 
         For j = 0 To 7
             For i = 0 To 11
@@ -370,16 +370,16 @@ Public Class StartWindow
                 ' The second name zero-pads columns 1 to 9, so C4 is also named C04, while C10 has
                 ' no padding.
                 If i < 9 Then
-                    WP(j, i) = New Well(ptTL.X, ptTL.Right, ptTL.Top, ptTL.Bottom, Chr(65 + j) & (1 + i).ToString, Chr(65 + j) & "0" & (1 + i).ToString, iID, iCount)
+                    WP(j, i) = New Well(rect.X, rect.Right, rect.Top, rect.Bottom, Chr(65 + j) & (1 + i).ToString, Chr(65 + j) & "0" & (1 + i).ToString, NotSetID, iCount)
                 Else
-                    WP(j, i) = New Well(ptTL.X, ptTL.Right, ptTL.Top, ptTL.Bottom, Chr(65 + j) & (1 + i).ToString, Chr(65 + j) & (1 + i).ToString, iID, iCount)
+                    WP(j, i) = New Well(rect.X, rect.Right, rect.Top, rect.Bottom, Chr(65 + j) & (1 + i).ToString, Chr(65 + j) & (1 + i).ToString, NotSetID, iCount)
                 End If
 
                 ' Each well is 30 pixels square on a 40 pixel pitch, starting at (5, 5).
-                ptTL.X += 40
+                rect.X += 40
             Next i
-            ptTL.X = 5
-            ptTL.Y += 40
+            rect.X = 5
+            rect.Y += 40
         Next j
 
     End Sub
