@@ -6,7 +6,7 @@ Option Strict On
 Public Class Graphs
     Private result, results() As String, SDate, EDate As DateTime
     Private ThisTask As DataSelection
-    Private f() As Integer, d As Integer
+    Private KeyColumns() As Integer, DateColumn As Integer
     Private TS As TimeSpan
     Private stBTM As Drawing.Bitmap
     Private DataPoints() As Points
@@ -21,72 +21,72 @@ Public Class Graphs
         EDate = EndDate
         ThisTask = Task
         TS = EDate.Subtract(SDate)
-        ' f holds the tab columns joined into the group key, and d is the date column that follows
-        ' them.
+        ' KeyColumns holds the tab columns joined into the group key, and DateColumn is the date
+        ' column that follows them.
         Select Case ThisTask
             Case DataSelection.UserOnly
-                ReDim f(0)
-                f(0) = 3
-                d = 4
+                ReDim KeyColumns(0)
+                KeyColumns(0) = 3
+                DateColumn = 4
                 Text = "User trend"
             Case DataSelection.OperatorsOnly
-                ReDim f(0)
-                f(0) = 3
-                d = 4
+                ReDim KeyColumns(0)
+                KeyColumns(0) = 3
+                DateColumn = 4
                 Text = "Operator trend"
             Case DataSelection.OperatorsVMachine
-                ReDim f(1)
-                f(0) = 3
-                f(1) = 4
-                d = 5
+                ReDim KeyColumns(1)
+                KeyColumns(0) = 3
+                KeyColumns(1) = 4
+                DateColumn = 5
                 Text = "Operator, Machine trend"
             Case DataSelection.MachineOnly
-                ReDim f(0)
-                f(0) = 3
-                d = 4
+                ReDim KeyColumns(0)
+                KeyColumns(0) = 3
+                DateColumn = 4
                 Text = "Machine trend"
             Case DataSelection.MachineVCapillary
-                ReDim f(1)
-                f(0) = 3
-                f(1) = 4
-                d = 5
+                ReDim KeyColumns(1)
+                KeyColumns(0) = 3
+                KeyColumns(1) = 4
+                DateColumn = 5
                 Text = "Machine, Capillary trend"
             Case DataSelection.MachineVOperator
-                ReDim f(1)
-                f(0) = 3
-                f(1) = 4
-                d = 5
+                ReDim KeyColumns(1)
+                KeyColumns(0) = 3
+                KeyColumns(1) = 4
+                DateColumn = 5
                 Text = "Machine, Operator trend"
             Case DataSelection.MachineVOperatorandCapillary
-                ReDim f(2)
-                f(0) = 3
-                f(1) = 4
-                f(2) = 5
-                d = 6
+                ReDim KeyColumns(2)
+                KeyColumns(0) = 3
+                KeyColumns(1) = 4
+                KeyColumns(2) = 5
+                DateColumn = 6
                 Text = "Machine, Operator, Capillary trend"
         End Select
         ' Sized to the rows between the header and the trailing piece.
         ReDim DataPoints(results.GetUpperBound(0) - 2)
         Dim i As Integer, v As Integer
         Dim l() As String, dates() As String, DT As DateTime, Ch As String, Diff As TimeSpan
-        v = f.GetUpperBound(0)
+        v = KeyColumns.GetUpperBound(0)
         For i = 1 To results.GetUpperBound(0) - 1
             l = results(i).Split(CChar(vbTab))
-            DataPoints(i - 1).xLS = CSng(l(0))
-            DataPoints(i - 1).xSS = CSng(l(1))
+            DataPoints(i - 1).LongScore = CSng(l(0))
+            DataPoints(i - 1).ShortScore = CSng(l(1))
             ' The date is read as day/month/year.
-            dates = l(d).Split(CChar("/"))
+            dates = l(DateColumn).Split(CChar("/"))
             DT = New DateTime(CInt(dates(2)), CInt(dates(1)), CInt(dates(0)))
             Diff = DT.Subtract(SDate)
-            ' yV holds days since the start date and is used as the horizontal position.
-            DataPoints(i - 1).yV = Diff.Days
+            ' Day holds days since the start date and is used as the horizontal position.
+            DataPoints(i - 1).Day = Diff.Days
             Select Case v
                 Case 2
-                    DataPoints(i - 1).Key = l(f(0)) & " : " & l(f(1)) & " : " & l(f(2))
+                    DataPoints(i - 1).Key = l(KeyColumns(0)) & " : " & l(KeyColumns(1)) & " : " & l(KeyColumns(2))
                 Case 1
-                    DataPoints(i - 1).Key = l(f(0)) & " : " & l(f(1))
+                    DataPoints(i - 1).Key = l(KeyColumns(0)) & " : " & l(KeyColumns(1))
                 Case Else
-                    DataPoints(i - 1).Key = l(f(0))
+                    DataPoints(i - 1).Key = l(KeyColumns(0))
             End Select
         Next
         Ch = ""
@@ -131,7 +131,7 @@ Public Class Graphs
         stGraph.DrawLine(Drawing.Pens.Black, 40, 10, 40, maxAvailableY - 90)
         For i = 0 To 70 Step 10
             stGraph.DrawString(i.ToString, stFont, Drawing.Brushes.Black, 10, maxAvailableY - 100 - i * scaleY)
-            stGraph.DrawLine(Drawing.Pens.Black, CSng(40), maxAvailableY - 90 - i * scaleY, CSng(maxAvailablex1 - 10), maxAvailableY - 90 - i * scaleY)
+            stGraph.DrawLine(Drawing.Pens.Black, 40, maxAvailableY - 90 - i * scaleY, maxAvailablex1 - 10, maxAvailableY - 90 - i * scaleY)
         Next
         ' Picks the smallest label step whose labels are more than 30 px apart. At 5 px per day, 7
         ' * 5 = 35, so labels are weekly and ticks are daily.
@@ -152,14 +152,14 @@ Public Class Graphs
             x2Axis = 30
         End If
         For i = 0 To TS.Days Step x1Axis
-            stGraph.DrawString(SDate.AddDays(i).ToShortDateString, stFont, Drawing.Brushes.Black, CSng(30 + i * scaleX), maxAvailableY - 85, stFMT)
+            stGraph.DrawString(SDate.AddDays(i).ToShortDateString, stFont, Drawing.Brushes.Black, 30 + i * scaleX, maxAvailableY - 85, stFMT)
         Next
         For i = 0 To TS.Days Step x2Axis
-            stGraph.DrawLine(Drawing.Pens.Black, CSng(40 + i * scaleX), maxAvailableY - 90, CSng(40 + i * scaleX), maxAvailableY - 85)
+            stGraph.DrawLine(Drawing.Pens.Black, 40 + i * scaleX, maxAvailableY - 90, 40 + i * scaleX, maxAvailableY - 85)
         Next
         For i = 0 To DataPoints.GetUpperBound(0)
-            stGraph.FillEllipse(Drawing.Brushes.Blue, CSng(40 - 2 + scaleX * DataPoints(i).yV), CSng(maxAvailableY - 90 - 2 - DataPoints(i).xLS * scaleY), 5, 5)
-            stGraph.FillEllipse(Drawing.Brushes.Red, CSng(40 - 2 + scaleX * DataPoints(i).yV), CSng(maxAvailableY - 90 - 2 - DataPoints(i).xSS * scaleY), 5, 5)
+            stGraph.FillEllipse(Drawing.Brushes.Blue, 40 - 2 + scaleX * DataPoints(i).Day, maxAvailableY - 90 - 2 - DataPoints(i).LongScore * scaleY, 5, 5)
+            stGraph.FillEllipse(Drawing.Brushes.Red, 40 - 2 + scaleX * DataPoints(i).Day, maxAvailableY - 90 - 2 - DataPoints(i).ShortScore * scaleY, 5, 5)
         Next
         stGraph.Dispose()
         stFont.Dispose()
@@ -226,10 +226,10 @@ Public Class Graphs
         p = 0
         For i = 0 To DataPoints.GetUpperBound(0)
             If CurKey = DataPoints(i).Key Then
-                Pa(p).X = CInt(40 + scaleX * DataPoints(i).yV)
-                Pb(p).X = CInt(40 + scaleX * DataPoints(i).yV)
-                Pa(p).Y = CInt(0 + (y - 90) - Math.Abs(DataPoints(i).xLS * scaleY))
-                Pb(p).Y = CInt(0 + (y - 90) - Math.Abs(DataPoints(i).xSS * scaleY))
+                Pa(p).X = CInt(40 + scaleX * DataPoints(i).Day)
+                Pb(p).X = CInt(40 + scaleX * DataPoints(i).Day)
+                Pa(p).Y = CInt(y - 90 - Math.Abs(DataPoints(i).LongScore * scaleY))
+                Pb(p).Y = CInt(y - 90 - Math.Abs(DataPoints(i).ShortScore * scaleY))
                 p += 1
             End If
         Next

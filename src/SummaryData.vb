@@ -11,8 +11,8 @@ End Enum
 ''' A value type, so assigning a Points copies all four fields.
 ''' </summary>
 Public Structure Points
-    Dim xLS As Single
-    Dim xSS As Single
-    Dim yV As Integer
+    Dim LongScore As Single
+    Dim ShortScore As Single
+    Dim Day As Integer
     Dim Key As String
 End Structure
