@@ -26,7 +26,7 @@ Partial Class frmMachine
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.btnNew = New System.Windows.Forms.Button
-        Me.cboMachiness = New System.Windows.Forms.ComboBox
+        Me.cboMachines = New System.Windows.Forms.ComboBox
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.cbocapillaries = New System.Windows.Forms.ComboBox
         Me.Label2 = New System.Windows.Forms.Label
@@ -44,7 +44,7 @@ Partial Class frmMachine
         '
         Me.GroupBox1.Controls.Add(Me.Label5)
         Me.GroupBox1.Controls.Add(Me.btnNew)
-        Me.GroupBox1.Controls.Add(Me.cboMachiness)
+        Me.GroupBox1.Controls.Add(Me.cboMachines)
         Me.GroupBox1.Location = New System.Drawing.Point(12, 12)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(365, 67)
@@ -70,14 +70,14 @@ Partial Class frmMachine
         Me.btnNew.Text = "New"
         Me.btnNew.UseVisualStyleBackColor = True
         '
-        'cboMachiness
+        'cboMachines
         '
-        Me.cboMachiness.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboMachiness.FormattingEnabled = True
-        Me.cboMachiness.Location = New System.Drawing.Point(9, 38)
-        Me.cboMachiness.Name = "cboMachiness"
-        Me.cboMachiness.Size = New System.Drawing.Size(271, 21)
-        Me.cboMachiness.TabIndex = 0
+        Me.cboMachines.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboMachines.FormattingEnabled = True
+        Me.cboMachines.Location = New System.Drawing.Point(9, 38)
+        Me.cboMachines.Name = "cboMachines"
+        Me.cboMachines.Size = New System.Drawing.Size(271, 21)
+        Me.cboMachines.TabIndex = 0
         '
         'GroupBox2
         '
@@ -192,7 +192,7 @@ Partial Class frmMachine
 
     End Sub
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents cboMachiness As System.Windows.Forms.ComboBox
+    Friend WithEvents cboMachines As System.Windows.Forms.ComboBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents chkCurrent As System.Windows.Forms.CheckBox
     Friend WithEvents txtMachinename As System.Windows.Forms.TextBox

@@ -30,7 +30,7 @@ Public Class frmMachine
         Me.GroupBox2.Text = "Adding a new Machine"
     End Sub
 
-    Private Sub cboMachines_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMachiness.SelectedIndexChanged
+    Private Sub cboMachines_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMachines.SelectedIndexChanged
         NewEditMachine()
     End Sub
 
@@ -45,7 +45,7 @@ Public Class frmMachine
         Try
             Dim OleCom As New OleDbCommand("Select IDmachine, MachineName, CapCount, Status from Machine where IDMachine = @ID", con)
             ' SelectedValue is IDMachine because ValueMember is set to it in Bindmachine.
-            OleCom.Parameters.AddWithValue("@ID", CType(cboMachiness.SelectedValue, Integer))
+            OleCom.Parameters.AddWithValue("@ID", CType(cboMachines.SelectedValue, Integer))
             If con.State <> ConnectionState.Open Then
                 con.Open()
             End If
@@ -98,10 +98,10 @@ Public Class frmMachine
             Dim ds As New DataTable("Machine")
             OleDa.Fill(ds)
             If ds.Rows.Count > 0 Then
-                cboMachiness.DataSource = ds
-                cboMachiness.DisplayMember = "MachineName"
-                cboMachiness.ValueMember = "IDMachine"
-                cboMachiness.Enabled = True
+                cboMachines.DataSource = ds
+                cboMachines.DisplayMember = "MachineName"
+                cboMachines.ValueMember = "IDMachine"
+                cboMachines.Enabled = True
                 Isloaded = True
                 NewEditMachine()
             Else
@@ -109,7 +109,7 @@ Public Class frmMachine
                 ' disabled because there is nothing to pick. The handler is called directly, as
                 ' PerformClick does nothing while the form is not yet shown.
                 btnNew_Click(btnNew, EventArgs.Empty)
-                cboMachiness.Enabled = False
+                cboMachines.Enabled = False
             End If
         Catch ex As Exception
             MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")

@@ -64,8 +64,8 @@ Public Class EditTests
                                         f.chkCurrent.Checked = CBool(entry(2))
                                         f.btnSubmit.PerformClick()
                                     Next
-                                    listEnabled = f.cboMachiness.Enabled
-                                    f.cboMachiness.SelectedIndex = f.cboMachiness.FindStringExact("OldBox1")
+                                    listEnabled = f.cboMachines.Enabled
+                                    f.cboMachines.SelectedIndex = f.cboMachines.FindStringExact("OldBox1")
                                     f.txtMachinename.Text = "OldBox9"
                                     f.cbocapillaries.SelectedIndex = 1
                                     f.btnSubmit.PerformClick()
