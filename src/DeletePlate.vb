@@ -67,10 +67,10 @@ Public Class DeletePlate
             ' is not cleared between the two statements.
             MyCommand.Parameters.AddWithValue("@ID", NoRecords)
             If con.State <> ConnectionState.Open Then con.Open()
-            NoRecords = MyCommand.ExecuteNonQuery
+            MyCommand.ExecuteNonQuery()
             If con.State <> ConnectionState.Open Then con.Open()
             MyCommand.CommandText = "Delete from Plate where Plate.IDPlate = @ID"
-            NoRecords = MyCommand.ExecuteNonQuery()
+            MyCommand.ExecuteNonQuery()
             Call LimitOnDate()
         Catch ex As Exception
             MsgBox("An error occurred" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Error")

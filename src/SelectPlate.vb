@@ -87,7 +87,7 @@ Public Class SelectPlate
                         If wells(x, y) Is Nothing Then
                             ' Wells are numbered down each column, eight per column. For example,
                             ' B03 is x = 1, y = 2, giving 2 * 8 + 1 = 17.
-                            PosOnCap = ((y * 8) + x)
+                            PosOnCap = y * ROWS + x
                             row = table.Select("WellNumber = " & PosOnCap)
                             If row.Length > 0 Then
                                 ' Columns 1 to 9 are padded to two digits, so y = 2 gives "A03"
@@ -197,7 +197,7 @@ Public Class SelectPlate
 
     Private Sub Info()
         Dim comm As OleDbCommand
-        Dim user As OleDbDataReader
+        Dim reader As OleDbDataReader
 
         Dim sql As String
 
@@ -218,23 +218,23 @@ Public Class SelectPlate
             sql &= "where plate.IDPlate = @PID"
             comm = New OleDbCommand(sql, con)
             comm.Parameters.AddWithValue("@PID", cboPlates.SelectedValue)
-            user = comm.ExecuteReader
+            reader = comm.ExecuteReader
 
             ' If no row comes back, MacN, UseN, PlaN and PlaID keep the previous plate's values, so
             ' viewing is blocked.
-            If user.HasRows Then
-                user.Read()
+            If reader.HasRows Then
+                reader.Read()
                 ' Trimmed because it is used as the lookup key for Capcount when the plate is
                 ' viewed.
-                MacN = user.GetString(0).Trim
-                UseN = user.GetString(1)
+                MacN = reader.GetString(0).Trim
+                UseN = reader.GetString(1)
                 PlaN = cboPlates.Text.Trim()
                 PlaID = CInt(cboPlates.SelectedValue)
 
                 lblInfo.Text = "Plate details: Ran on: '" & _
                                 MacN & "', by: '" & _
-                                UseN & "' on " & user.GetDateTime(2).ToShortDateString & "." & vbCrLf & _
-                                "Average Phred scores: '" & user.GetInt32(3).ToString & " and " & user.GetInt32(4).ToString & "' (Long and short)"
+                                UseN & "' on " & reader.GetDateTime(2).ToShortDateString & "." & vbCrLf & _
+                                "Average Phred scores: '" & reader.GetInt32(3).ToString & " and " & reader.GetInt32(4).ToString & "' (Long and short)"
             Else
                 btnView.Enabled = False
             End If

@@ -61,7 +61,7 @@ Public Class Well
         End If
         ' Always 30 pixels square from (ix1, iy1), drawn over the fill; ix2 and iy2 are used only by IsMe.
         g.DrawRectangle(Pens.Black, ix1, iy1, 30, 30)
-        g.DrawString(sWell0Name, f, Brushes.Black, ix1 + 0, iy1 + 7)
+        g.DrawString(sWell0Name, f, Brushes.Black, ix1, iy1 + 7)
     End Sub
 
     Public Sub DrawMeDown(ByVal g As System.Drawing.Graphics, ByVal f As System.Drawing.Font)
@@ -204,22 +204,16 @@ Public Class Well
         'reads the file and calculates values for long and short read
         Dim sr As StreamReader
         Dim oBP As BasePair
-        Dim sFile As String
         Dim ROI(1) As Integer
-        Dim av As Integer
         Dim bBP As New Collection
-        Dim bLong(1) As Boolean
-        Dim bShort(1) As Boolean
         Dim bPass(1) As Boolean
         Dim iScore() As Integer
         Dim i, ii As Integer
         Dim s As String
         Dim sum, fScore, sDone As Single
 
-        sFile = TheFile
         ROI(0) = ROILong
         ROI(1) = ROIShort
-        av = AvPhred
         'load the file
         Try
             sr = New StreamReader(FileName)
@@ -256,7 +250,6 @@ Public Class Well
         'check if long has enough data
         If bBP.Count >= ROI(ii) Then
             ReDim iScore(bBP.Count - 1)
-            bLong(ii) = True
             For i = 0 To bBP.Count - 1
                 iScore(i) = CType(bBP(i + 1), BasePair).Score
                 If i < ROI(ii) Then
@@ -273,13 +266,11 @@ Public Class Well
                 End If
             Next
             ' Math.Round to one decimal uses banker's rounding, so 22.25 becomes 22.2.
-            sDone = CSng(System.Math.Round(CDbl(fScore / ROI(ii)), 1))
-            If sDone >= av Then   'Does it pass 
+            sDone = CSng(System.Math.Round(fScore / ROI(ii), 1))
+            If sDone >= AvPhred Then   'Does it pass 
                 bPass(ii) = True
-                bShort(ii) = True
             Else
                 bPass(ii) = False
-                bShort(ii) = False
             End If
         Else
             sum = 0
@@ -289,9 +280,8 @@ Public Class Well
             Next
             ' A negative score marks a read too short: the total of all scores over the region
             ' length, so 3 bases summing 90 with a region of 10 give -9.0.
-            sDone = -CSng(System.Math.Round(CDbl(sum / ROI(ii)), 1))
+            sDone = -CSng(System.Math.Round(sum / ROI(ii), 1))
             bPass(ii) = False   'Does not have enough data to pass
-            bShort(ii) = False
         End If
         ROILS = sDone
         ROILB = bPass(ii)
@@ -303,7 +293,6 @@ Public Class Well
         'check if short has enough data
         If bBP.Count >= ROI(ii) Then
             ReDim iScore(bBP.Count - 1)
-            bLong(ii) = True
             For i = 0 To bBP.Count - 1
                 iScore(i) = CType(bBP(i + 1), BasePair).Score
                 If i < ROI(ii) Then
@@ -317,13 +306,11 @@ Public Class Well
                     fScore = sum
                 End If
             Next
-            sDone = CSng(System.Math.Round(CDbl(fScore / ROI(ii)), 1))
-            If sDone >= av Then   'Does it pass 
+            sDone = CSng(System.Math.Round(fScore / ROI(ii), 1))
+            If sDone >= AvPhred Then   'Does it pass 
                 bPass(ii) = True
-                bShort(ii) = True
             Else
                 bPass(ii) = False
-                bShort(ii) = False
             End If
         Else
             sum = 0
@@ -331,9 +318,8 @@ Public Class Well
             For x As Integer = 0 To bBP.Count - 1
                 sum += CType(bBP(x + 1), BasePair).Score
             Next
-            sDone = -CSng(System.Math.Round(CDbl(sum / ROI(ii)), 1))
+            sDone = -CSng(System.Math.Round(sum / ROI(ii), 1))
             bPass(ii) = False   'Does not have enough data to pass
-            bShort(ii) = False
         End If
         ROISS = sDone
         ROISB = bPass(ii)

@@ -1,9 +1,5 @@
 Imports System.Data
 Imports System.Data.OleDb
-Imports System.Drawing.Bitmap
-Imports System.Drawing.Graphics
-Imports System.Drawing.Font
-Imports System.Drawing.Point
 
 Public Class WellSetup
     Private con As OleDbConnection  'Database connection
@@ -61,14 +57,14 @@ Public Class WellSetup
             Else
                 cboPeople.Enabled = False    'Diasble the combobox if no active Personnel
             End If
-        Catch ex3 As Exception
-            MsgBox("An error occurred" & vbCrLf & ex3.Message, MsgBoxStyle.Information, "Error")
+        Catch ex As Exception
+            MsgBox("An error occurred" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Error")
             cboPeople.Enabled = False
         Finally
             ' Runs whether or not the query failed, so the connection is left closed either way.
             Try
                 con.Close()
-            Catch ex5 As Exception
+            Catch ex As Exception
                 'Do nothing
             End Try
         End Try

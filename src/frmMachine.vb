@@ -190,8 +190,7 @@ Public Class frmMachine
             If con.State <> ConnectionState.Open Then
                 con.Open()
             End If
-            Dim RE As Integer
-            RE = OleCom.ExecuteNonQuery()
+            OleCom.ExecuteNonQuery()
             ' Reloading refreshes the list with the saved name and refills the edit fields from
             ' the selected row, which also sets bnew back to False.
             Bindmachine()

@@ -195,7 +195,7 @@ Public Class frmPerson
         End If
         Try
             If con.State <> ConnectionState.Open Then con.Open()
-            Status = DB.ExecuteNonQuery
+            DB.ExecuteNonQuery()
             BindPerson()
             MsgBox("The new user data was added successfully.", MsgBoxStyle.Information, "Data added")
         Catch ex As Exception
