@@ -57,7 +57,6 @@ Public Class DeletePlate
             '#################################################
             ' only goes ahead if a plate has been confirmed #
             '#################################################
-            NoRecords = CInt(cboPlates.SelectedValue)
             ' OleDb binds parameters by position, not by name, so the count query's name parameter
             ' must go or it would fill the first placeholder below.
             MyCommand.Parameters.Clear()
@@ -65,7 +64,7 @@ Public Class DeletePlate
             MyCommand.CommandText = "Delete from Well where Well.PlateID = @ID"
             ' This one parameter also serves the plate delete further down, since the collection
             ' is not cleared between the two statements.
-            MyCommand.Parameters.AddWithValue("@ID", NoRecords)
+            MyCommand.Parameters.AddWithValue("@ID", CInt(cboPlates.SelectedValue))
             If con.State <> ConnectionState.Open Then con.Open()
             MyCommand.ExecuteNonQuery()
             If con.State <> ConnectionState.Open Then con.Open()

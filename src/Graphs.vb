@@ -68,7 +68,7 @@ Public Class Graphs
         ' Sized to the rows between the header and the trailing piece.
         ReDim DataPoints(results.GetUpperBound(0) - 2)
         Dim i As Integer, v As Integer
-        Dim l() As String, dates() As String, DT As DateTime, Ch As String, Diff As TimeSpan
+        Dim l() As String, dates() As String, DT As DateTime, seenKeys As String, Diff As TimeSpan
         v = KeyColumns.GetUpperBound(0)
         For i = 1 To results.GetUpperBound(0) - 1
             l = results(i).Split(CChar(vbTab))
@@ -89,12 +89,12 @@ Public Class Graphs
                     DataPoints(i - 1).Key = l(KeyColumns(0))
             End Select
         Next
-        Ch = ""
+        seenKeys = ""
         cboKeys.Items.Add("Select a set")
         For i = 0 To DataPoints.GetUpperBound(0)
             ' Keys are wrapped in "~" so a key is not found inside a longer one.
-            If Ch.IndexOf("~" & DataPoints(i).Key & "~") = -1 Then
-                Ch = Ch & "~" & DataPoints(i).Key & "~"
+            If seenKeys.IndexOf("~" & DataPoints(i).Key & "~") = -1 Then
+                seenKeys = seenKeys & "~" & DataPoints(i).Key & "~"
                 cboKeys.Items.Add(DataPoints(i).Key)
             End If
         Next

@@ -7,7 +7,7 @@ Imports System.IO
 Public Class Well
     Private ix1, ix2, iy1, iy2 As Integer
     Private iUserID As Integer   'The user's number
-    Private iWellID As Integer     'The plate number
+    Private iWellID As Integer     'The well number on the plate
     Private iCapillary As Integer     'The capillary number
     Private sWellname As String         'Wellname on the plate
     Private sWell0Name As String         'Wellname from Array (3digit)

@@ -8,7 +8,7 @@ Public Class WellInfo
 
     Private ix1, ix2 As Integer 'Well coordinates
     Private iy1, iy2 As Integer 'Well coordinates
-    Private iWellID As Integer 'UserID on database
+    Private iWellID As Integer 'Well number on database
     Private iCapillary As Integer 'Capillary ID on database
     Private sWell0Name As String 'Well0 based name (A01 = A01)
     Private sUserName As String 'User Name (as returned by query)
